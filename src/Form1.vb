@@ -785,7 +785,7 @@ Public Class Form1
         Dim gBoard As Graphics = Graphics.FromImage(Bmp2)
         ' The copied area is the grid plus half a cell on every side. Intersection i therefore
         ' lands at i × bDx − bDx / 2 in Bmp2, which is where the samples are taken.
-        Dim recta_Sour As New Rectangle(Me.Left + 30 - bDx / 2, Me.Top + 30 - bDy / 2, PictureBox5.Width + bDx, PictureBox5.Height + bDy)
+        Dim recta_Sour As New Rectangle(Me.Left + PictureBox5.Left - bDx / 2, Me.Top + PictureBox5.Top - bDy / 2, PictureBox5.Width + bDx, PictureBox5.Height + bDy)
         Dim recta_Dest As New Rectangle(0, 0, PictureBox5.Width + bDx, PictureBox5.Height + bDy)
 
         gBoard.DrawImage(Bmp1, recta_Dest, recta_Sour, GraphicsUnit.Pixel)
