@@ -904,6 +904,9 @@ Public Class Form1
                     End If
                 End If
 
+                BBXk = BBX
+                BBYk = BBY
+
                 PictureBox2.Refresh()
                 myPen1.Dispose()
                 myBrush.Dispose()

@@ -1,17 +1,6 @@
 Public Class BoardTests
     Inherits FormTest
 
-    Private Shared Function Board(black As Point(), white As Point()) As Integer(,)
-        Dim s(20, 20) As Integer
-        For Each p As Point In black
-            s(p.X, p.Y) = 1
-        Next
-        For Each p As Point In white
-            s(p.X, p.Y) = -1
-        Next
-        Return s
-    End Function
-
     Private Sub AssertRead(stones As Integer(,))
         For i As Integer = 1 To 19
             For j As Integer = 1 To 19
@@ -45,12 +34,9 @@ Public Class BoardTests
         Start()
         LockOver(Board({New Point(3, 3)}, {New Point(5, 5)}))
         F.Button2.PerformClick()
-        Dim p As New Point(F.PictureBox5.Left + CInt(6 * F.bDx), F.PictureBox5.Top + CInt(6 * F.bDy))
-        Raise(F.PictureBox2, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
-        Raise(F.PictureBox2, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+        Gesture(MouseButtons.Left, Spot(7, 7))
         F.Button3.PerformClick()
-        Raise(F.PictureBox2, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y + 20, 0))
-        Raise(F.PictureBox2, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y + 20, 0))
+        Gesture(MouseButtons.Left, Spot(7, 8))
         Assert.Equal(1, F.GoBanKento(7, 7))
         Assert.Equal(1, F.Wcount)
 
@@ -60,12 +46,7 @@ Public Class BoardTests
         picture.Close()
         Pump()
         AssertRead(stones)
-        Dim drawing As Bitmap = F.PictureBox2.Image
-        For x As Integer = 0 To drawing.Width - 1
-            For y As Integer = 0 To drawing.Height - 1
-                Assert.Equal(Color.Blue.ToArgb(), drawing.GetPixel(x, y).ToArgb())
-            Next
-        Next
+        Assert.True(Blank())
         For i As Integer = 1 To 19
             For j As Integer = 1 To 19
                 Assert.Equal(0, F.GoBanKento(i, j))

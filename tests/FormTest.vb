@@ -61,6 +61,18 @@ Public MustInherit Class FormTest
         Return board
     End Function
 
+    ''' <summary>A board for ShowBoard: 1 at the black points, −1 at the white ones.</summary>
+    Protected Shared Function Board(black As Point(), white As Point()) As Integer(,)
+        Dim s(20, 20) As Integer
+        For Each p As Point In black
+            s(p.X, p.Y) = 1
+        Next
+        For Each p As Point In white
+            s(p.X, p.Y) = -1
+        Next
+        Return s
+    End Function
+
     ''' <summary>Locks the form with the board picture of stones above the grid.</summary>
     Protected Sub LockOver(stones As Integer(,))
         Dim board As Form = ShowBoard(stones)
@@ -73,6 +85,47 @@ Public MustInherit Class FormTest
     Protected Shared Sub Raise(c As Control, name As String, e As EventArgs)
         GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
     End Sub
+
+    ''' <summary>Where the form puts intersection (i, j) on PictureBox2, once locked.</summary>
+    Protected Function Spot(i As Integer, j As Integer) As Point
+        Return New Point(CInt(F.PictureBox5.Left + (i - 1) * F.bDx), CInt(F.PictureBox5.Top + (j - 1) * F.bDy))
+    End Function
+
+    ''' <summary>A press at the first point, moves through the others and a release at the last, on PictureBox2.</summary>
+    Protected Sub Gesture(button As MouseButtons, ParamArray points As Point())
+        Dim pb As PictureBox = F.PictureBox2
+        Raise(pb, "OnMouseDown", New MouseEventArgs(button, 1, points(0).X, points(0).Y, 0))
+        For Each p As Point In points.Skip(1)
+            Raise(pb, "OnMouseMove", New MouseEventArgs(button, 0, p.X, p.Y, 0))
+        Next
+        Dim up As New MouseEventArgs(button, 1, points.Last().X, points.Last().Y, 0)
+        Raise(pb, "OnClick", up)
+        Raise(pb, "OnMouseClick", up)
+        Raise(pb, "OnMouseUp", up)
+    End Sub
+
+    ''' <summary>How many pixels of colour c PictureBox2 shows within half a cell of intersection (i, j).</summary>
+    Protected Function Count(i As Integer, j As Integer, c As Color) As Integer
+        Dim drawing As Bitmap = F.PictureBox2.Image, p As Point = Spot(i, j), n As Integer = 0
+        Dim rx As Integer = CInt(F.bDx / 2) - 1, ry As Integer = CInt(F.bDy / 2) - 1
+        For x As Integer = p.X - rx To p.X + rx
+            For y As Integer = p.Y - ry To p.Y + ry
+                If drawing.GetPixel(x, y).ToArgb() = c.ToArgb() Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    ''' <summary>Whether PictureBox2 shows nothing but Blue, the see-through colour.</summary>
+    Protected Function Blank() As Boolean
+        Dim drawing As Bitmap = F.PictureBox2.Image
+        For x As Integer = 0 To drawing.Width - 1
+            For y As Integer = 0 To drawing.Height - 1
+                If drawing.GetPixel(x, y).ToArgb() <> Color.Blue.ToArgb() Then Return False
+            Next
+        Next
+        Return True
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
