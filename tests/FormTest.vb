@@ -10,7 +10,7 @@ Public MustInherit Class FormTest
     Implements IDisposable
 
     Private ReadOnly oldDir As String = Environment.CurrentDirectory
-    Protected ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+    Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
     Protected F As Form1
 
     Protected Sub New()
