@@ -76,8 +76,8 @@ Public Class Form1
                 Dim cHTSIZE As Integer
 
                 ' LParam carries the pointer's screen position, with x in the low 16 bits and y in
-                ' the high 16 bits.
-                p = Me.PointToClient(New Point(m.LParam.ToInt32() Mod 65536, m.LParam.ToInt32() \ 65536))
+                ' the high 16 bits, both signed.
+                p = Me.PointToClient(New Point(m.LParam.ToInt32()))
 
                 ' When locked, the edge strip has zero width, so none of the tests below can match
                 ' and the message goes to the default handler. When unlocked, an 18 px strip
@@ -290,6 +290,9 @@ Public Class Form1
 
             PictureBox2.Visible = True
 
+            ' The board is read first, as the count mode marks the stones read.
+            Call banmenget()
+
             ' Dispatches on the restored or current mode. The mode handlers set CheckBox1.Checked
             ' again, which raises no further event because the box is already checked.
             If ModeSelect = "free" Then
@@ -309,8 +312,6 @@ Public Class Form1
             End If
 
             PictureBox2.Focus()
-
-            Call banmenget()
 
             Exit Sub
         End If
@@ -399,6 +400,7 @@ Public Class Form1
                         myPen1.Color = System.Drawing.Color.LimeGreen
                     End If
 
+                    Pic2g.Dispose()
                     Pic2g = Graphics.FromImage(PictureBox2.Image)
                     ' The line is a quarter of a cell wide and the dot an eighth, both truncated:
                     ' a 220 px grid gives 3 and 1.
@@ -418,6 +420,8 @@ Public Class Form1
                     ' Points off the 19x19 area, including the −1 start value, are ignored, so the
                     ' arrays are only indexed from 1 to 19 here.
                     If BBX < 1 Or BBX > 19 Or BBY < 1 Or BBY > 19 Then
+                        FreeX = e.X
+                        FreeY = e.Y
                         Exit Sub
                     End If
 
@@ -427,6 +431,7 @@ Public Class Form1
                     Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
                     Dim myBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 
+                    Pic2g.Dispose()
                     Pic2g = Graphics.FromImage(PictureBox2.Image)
                     myPen1.Width = bDy / 4
 
@@ -512,6 +517,7 @@ Public Class Form1
             Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
             Dim myBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
 
+            Pic2g.Dispose()
             Pic2g = Graphics.FromImage(PictureBox2.Image)
             myPen1.Width = bDy / 4
             myPen1.Color = System.Drawing.Color.Blue
@@ -567,6 +573,10 @@ Public Class Form1
 
     Private Sub Pic2reset()
         Dim RECT As New Rectangle(Me.Left, Me.Top, Me.Width, Me.Height)
+        If PictureBox2.Image IsNot Nothing Then
+            Pic2g.Dispose()
+            PictureBox2.Image.Dispose()
+        End If
         PictureBox2.Image = New Bitmap(Me.Width, Me.Height)
         PictureBox2.Top = 0
         PictureBox2.Left = 0
@@ -578,6 +588,7 @@ Public Class Form1
 
         ' Resetting the move counter restarts stone numbering at 1 after a clear or a new lock.
         Count_Kento = 0
+        BBXk = 0
         For i As Integer = 0 To 20
             For j As Integer = 0 To 20
                 GoBanKeisei(i, j) = 0
@@ -651,6 +662,8 @@ Public Class Form1
 
         ModeSelect = "mark"
         CheckBox1.Checked = True
+        ' No stone is numbered in this mode yet, so its first click is never refused.
+        BBXk = 0
 
         RadioButton1.Text = "黒"
         RadioButton1.ForeColor = Color.Black
@@ -707,6 +720,7 @@ Public Class Form1
                         myPen1.Color = System.Drawing.Color.White
                         myBrush.Color = System.Drawing.Color.White
                     End If
+                    Pic2g.Dispose()
                     Pic2g = Graphics.FromImage(PictureBox2.Image)
                     myPen1.Width = bDy / 8
                     Pic2g.DrawRectangle(myPen1, FreeX - (myPen1.Width / 2), FreeY - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
@@ -790,6 +804,7 @@ Public Class Form1
 
         gBoard.DrawImage(Bmp1, recta_Dest, recta_Sour, GraphicsUnit.Pixel)
         gBoard.Dispose()
+        Bmp1.Dispose()
 
         Dim Ptmp1 As Color
         Dim Ptmp2 As Color
@@ -823,6 +838,7 @@ Public Class Form1
                 End If
             Next
         Next
+        Bmp2.Dispose()
 #End Region
     End Sub
 
@@ -838,9 +854,9 @@ Public Class Form1
             BBY = Fix((FreeY - PictureBox5.Top + bDy / 2) / bDy) + 1
 
             If ((BBX > 0) And (BBX < 20)) And ((BBY > 0) And (BBY < 20)) Then
-                ' A click on the same point as the previous one is ignored, so one point is not
+                ' A left click on the point numbered last is ignored, so one point is not
                 ' numbered twice in a row.
-                If (BBX = BBXk) And (BBY = BBYk) Then
+                If (BBX = BBXk) And (BBY = BBYk) And (e.Button = System.Windows.Forms.MouseButtons.Left) Then
                     Exit Sub
                 End If
 
@@ -858,6 +874,7 @@ Public Class Form1
                     myBrush.Color = System.Drawing.Color.White
                 End If
 
+                Pic2g.Dispose()
                 Pic2g = Graphics.FromImage(PictureBox2.Image)
 
                 ' The stone diameter is one cell less 2 px, about 10 px on a 220 px grid.
@@ -895,6 +912,8 @@ Public Class Form1
 
                     ' Recorded so that a ladder stops at numbered stones.
                     GoBanKento(BBX, BBY) = Count_Kento
+                    BBXk = BBX
+                    BBYk = BBY
 
                     ' The colour alternates after every placed stone.
                     If RadioButton1.Checked Then
@@ -902,10 +921,11 @@ Public Class Form1
                     Else
                         RadioButton1.Checked = True
                     End If
+                Else
+                    ' An erased point holds no move number and may be numbered again.
+                    GoBanKento(BBX, BBY) = 0
+                    BBXk = 0
                 End If
-
-                BBXk = BBX
-                BBYk = BBY
 
                 PictureBox2.Refresh()
                 myPen1.Dispose()
@@ -1030,9 +1050,13 @@ Public Class Form1
                         Dim sichoBlack As New SolidBrush(Color.DarkSlateGray)
                         Dim sichoWhite As New SolidBrush(Color.LightGray)
 
+                        Pic2g.Dispose()
                         Pic2g = Graphics.FromImage(PictureBox2.Image)
 
                         Dim X1, Y1 As Integer
+                        ' The walk moves BBX/BBY, so the start is kept for the next ladder.
+                        Dim BBXs As Integer = BBX
+                        Dim BBYs As Integer = BBY
 
                         myPen1.Width = bDy / 2
 
@@ -1111,6 +1135,8 @@ SichoOUT:
                                 Pic2g.FillEllipse(sichoWhite, FreeX + (X1 * bDx) - (myPen1.Width / 2), FreeY + (Y1 * bDy) - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
                             End If
                         End While
+                        BBX = BBXs
+                        BBY = BBYs
 
                         PictureBox2.Refresh()
                         myPen1.Dispose()

@@ -26,8 +26,10 @@ Public Class DrawTests
     Public Sub StonesAreNumberedInTurnAndOnePointIsNotNumberedTwiceInARow()
         Start()
         LockOver(Empty)
+        Gesture(MouseButtons.Left, Spot(2, 3), Spot(3, 3))
         F.Button2.PerformClick()
         Gesture(MouseButtons.Left, Spot(3, 3))
+        Assert.Equal(1, F.GoBanKento(3, 3))
         Gesture(MouseButtons.Left, Spot(3, 3))
         Gesture(MouseButtons.Left, Spot(4, 3))
         Gesture(MouseButtons.Left, Spot(5, 3))
@@ -37,8 +39,8 @@ Public Class DrawTests
         Assert.True(Count(5, 3, Color.Black) > Count(5, 3, Color.White))
         Assert.True(F.RadioButton2.Checked)
 
-        Gesture(MouseButtons.Right, Spot(4, 3))
-        Assert.Equal(0, Count(4, 3, Color.White))
+        Gesture(MouseButtons.Right, Spot(5, 3))
+        Assert.Equal(0, Count(5, 3, Color.Black))
         Gesture(MouseButtons.Left, New Point(F.PictureBox5.Left + CInt(20 * F.bDx), Spot(1, 1).Y))
         Assert.True(F.RadioButton2.Checked)
         Gesture(MouseButtons.Left, Spot(6, 3))
@@ -114,6 +116,10 @@ Public Class DrawTests
         Assert.Equal(5, F.Bcount)
         Assert.Equal(2, F.Wcount)
         Assert.Equal(CInt(6 / 9 * F.Width), F.Label5.Width)
+
+        F.RadioButton1.Checked = True
+        Gesture(MouseButtons.Left, Spot(2, 9), New Point(0, Spot(2, 9).Y), Spot(1, 9), Spot(3, 9))
+        Assert.Equal({1, 1, 1}, Enumerable.Range(1, 3).Select(Function(i) F.GoBanKeisei(i, 9)))
     End Sub
 
     <Fact>
