@@ -969,8 +969,8 @@ Public Class Form1
                         ' and sichoMuki1 tells which came first. Opposite keys fall to Case Else
                         ' and cancel.
                         Select Case sichoMuki1 * sichoMuki2
-                            Case 37 * 38
-                                If sichoMuki1 = 37 Then
+                            Case Keys.Left * Keys.Up
+                                If sichoMuki1 = Keys.Left Then
                                     ' Steps are in grid units with y growing downward, so Up is dY
                                     ' = −1. dX1/dY1 always follow the first key.
                                     savSycho.dX1 = -1
@@ -978,46 +978,46 @@ Public Class Form1
                                     savSycho.dX2 = 0
                                     savSycho.dY2 = -1
                                 End If
-                                If sichoMuki1 = 38 Then
+                                If sichoMuki1 = Keys.Up Then
                                     savSycho.dX1 = 0
                                     savSycho.dY1 = -1
                                     savSycho.dX2 = -1
                                     savSycho.dY2 = 0
                                 End If
-                            Case 38 * 39
-                                If sichoMuki1 = 39 Then
+                            Case Keys.Up * Keys.Right
+                                If sichoMuki1 = Keys.Right Then
                                     savSycho.dX1 = 1
                                     savSycho.dY1 = 0
                                     savSycho.dX2 = 0
                                     savSycho.dY2 = -1
                                 End If
-                                If sichoMuki1 = 38 Then
+                                If sichoMuki1 = Keys.Up Then
                                     savSycho.dX1 = 0
                                     savSycho.dY1 = -1
                                     savSycho.dX2 = 1
                                     savSycho.dY2 = 0
                                 End If
-                            Case 39 * 40
-                                If sichoMuki1 = 39 Then
+                            Case Keys.Right * Keys.Down
+                                If sichoMuki1 = Keys.Right Then
                                     savSycho.dX1 = 1
                                     savSycho.dY1 = 0
                                     savSycho.dX2 = 0
                                     savSycho.dY2 = 1
                                 End If
-                                If sichoMuki1 = 40 Then
+                                If sichoMuki1 = Keys.Down Then
                                     savSycho.dX1 = 0
                                     savSycho.dY1 = 1
                                     savSycho.dX2 = 1
                                     savSycho.dY2 = 0
                                 End If
-                            Case 37 * 40
-                                If sichoMuki1 = 37 Then
+                            Case Keys.Left * Keys.Down
+                                If sichoMuki1 = Keys.Left Then
                                     savSycho.dX1 = -1
                                     savSycho.dY1 = 0
                                     savSycho.dX2 = 0
                                     savSycho.dY2 = 1
                                 End If
-                                If sichoMuki1 = 40 Then
+                                If sichoMuki1 = Keys.Down Then
                                     savSycho.dX1 = 0
                                     savSycho.dY1 = 1
                                     savSycho.dX2 = -1
