@@ -283,8 +283,8 @@ Public Class Form1
             ' The 19 lines span 18 gaps, and the −1 puts the last line on the last pixel. For
             ' example, a 220 px grid gives bDx = 219 / 18 ≈ 12.17. Every grid-to-pixel conversion
             ' depends on these values, so they only mean something after the first lock.
-            bDx = CInt(PictureBox5.Width - 1) / 18
-            bDy = CInt(PictureBox5.Height - 1) / 18
+            bDx = (PictureBox5.Width - 1) / 18
+            bDy = (PictureBox5.Height - 1) / 18
 
             Call Pic2reset()
 
@@ -572,7 +572,6 @@ Public Class Form1
 
 
     Private Sub Pic2reset()
-        Dim RECT As New Rectangle(Me.Left, Me.Top, Me.Width, Me.Height)
         If PictureBox2.Image IsNot Nothing Then
             Pic2g.Dispose()
             PictureBox2.Image.Dispose()
@@ -580,8 +579,8 @@ Public Class Form1
         PictureBox2.Image = New Bitmap(Me.Width, Me.Height)
         PictureBox2.Top = 0
         PictureBox2.Left = 0
-        PictureBox2.Width = RECT.Width
-        PictureBox2.Height = RECT.Height
+        PictureBox2.Width = Me.Width
+        PictureBox2.Height = Me.Height
         Pic2g = Graphics.FromImage(PictureBox2.Image)
         ' 塗色のブランシ作成
         Pic2g.FillRectangle(Brushes.Blue, 0, 0, Me.Width, Me.Height)
@@ -818,12 +817,12 @@ Public Class Form1
                 ' and bDy/6 up or down, so neither lies on the grid lines through it.
                 Ptmp1 = Bmp2.GetPixel(cbmpX - bDx / 4, cbmpY + bDy / 6)
                 Ptmp2 = Bmp2.GetPixel(cbmpX + bDx / 4, cbmpY - bDy / 6)
-                Dim R1 As Integer = Val(Ptmp1.R.ToString)
-                Dim G1 As Integer = Val(Ptmp1.G.ToString)
-                Dim B1 As Integer = Val(Ptmp1.B.ToString)
-                Dim R2 As Integer = Val(Ptmp2.R.ToString)
-                Dim G2 As Integer = Val(Ptmp2.G.ToString)
-                Dim B2 As Integer = Val(Ptmp2.B.ToString)
+                Dim R1 As Integer = Ptmp1.R
+                Dim G1 As Integer = Ptmp1.G
+                Dim B1 As Integer = Ptmp1.B
+                Dim R2 As Integer = Ptmp2.R
+                Dim G2 As Integer = Ptmp2.G
+                Dim B2 As Integer = Ptmp2.B
 
                 ' Both samples must agree. The board test comes first: strongly more red than blue
                 ' reads as empty wood. Next, dark red and green reads as black, then bright blue
