@@ -429,7 +429,6 @@ Public Class Form1
                     FreeY = PictureBox5.Top + (BBY - 1) * bDy
 
                     Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
-                    Dim myBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 
                     Pic2g.Dispose()
                     Pic2g = Graphics.FromImage(PictureBox2.Image)
@@ -479,7 +478,6 @@ Public Class Form1
 
                     PictureBox2.Refresh()
                     myPen1.Dispose()
-                    myBrush.Dispose()
 
                     FreeX = e.X
                     FreeY = e.Y
@@ -515,7 +513,6 @@ Public Class Form1
             FreeY = PictureBox5.Top + (BBY - 1) * bDy
 
             Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
-            Dim myBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
 
             Pic2g.Dispose()
             Pic2g = Graphics.FromImage(PictureBox2.Image)
@@ -534,7 +531,6 @@ Public Class Form1
 
             PictureBox2.Refresh()
             myPen1.Dispose()
-            myBrush.Dispose()
 
             FreeX = e.X
             FreeY = e.Y
@@ -699,7 +695,6 @@ Public Class Form1
         RadioButton2.Top = RadioButton1.Top + RadioButton1.Height + 1
 
         Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
-        Dim myBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
 
         ' Draws a small square on every stone read from the screen, black or white, so the reading
         ' can be checked. Empty points get nothing.
@@ -709,15 +704,12 @@ Public Class Form1
                 FreeY = PictureBox5.Top + (j - 1) * bDy
                 If GoBanStone(i, j) = 0 Then
                     myPen1.Color = System.Drawing.Color.Blue
-                    myBrush.Color = System.Drawing.Color.Blue
                 Else
                     If GoBanStone(i, j) > 0 Then
                         myPen1.Color = System.Drawing.Color.Black
-                        myBrush.Color = System.Drawing.Color.Black
                     End If
                     If GoBanStone(i, j) < 0 Then
                         myPen1.Color = System.Drawing.Color.White
-                        myBrush.Color = System.Drawing.Color.White
                     End If
                     Pic2g.Dispose()
                     Pic2g = Graphics.FromImage(PictureBox2.Image)
@@ -729,7 +721,6 @@ Public Class Form1
         Next
 
         myPen1.Dispose()
-        myBrush.Dispose()
 
         Label5.Visible = True
         Label6.Visible = True
