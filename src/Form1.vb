@@ -928,7 +928,7 @@ Public Class Form1
     End Sub
 
     Private Sub PictureBox2_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles PictureBox2.PreviewKeyDown
-        Dim savSycho As sichoStart
+        Dim savSicho As sichoStart
 
         Select Case e.KeyCode
             Case Keys.ControlKey
@@ -963,55 +963,55 @@ Public Class Form1
                                 If sichoMuki1 = Keys.Left Then
                                     ' Steps are in grid units with y growing downward, so Up is dY
                                     ' = −1. dX1/dY1 always follow the first key.
-                                    savSycho.dX1 = -1
-                                    savSycho.dY1 = 0
-                                    savSycho.dX2 = 0
-                                    savSycho.dY2 = -1
+                                    savSicho.dX1 = -1
+                                    savSicho.dY1 = 0
+                                    savSicho.dX2 = 0
+                                    savSicho.dY2 = -1
                                 End If
                                 If sichoMuki1 = Keys.Up Then
-                                    savSycho.dX1 = 0
-                                    savSycho.dY1 = -1
-                                    savSycho.dX2 = -1
-                                    savSycho.dY2 = 0
+                                    savSicho.dX1 = 0
+                                    savSicho.dY1 = -1
+                                    savSicho.dX2 = -1
+                                    savSicho.dY2 = 0
                                 End If
                             Case Keys.Up * Keys.Right
                                 If sichoMuki1 = Keys.Right Then
-                                    savSycho.dX1 = 1
-                                    savSycho.dY1 = 0
-                                    savSycho.dX2 = 0
-                                    savSycho.dY2 = -1
+                                    savSicho.dX1 = 1
+                                    savSicho.dY1 = 0
+                                    savSicho.dX2 = 0
+                                    savSicho.dY2 = -1
                                 End If
                                 If sichoMuki1 = Keys.Up Then
-                                    savSycho.dX1 = 0
-                                    savSycho.dY1 = -1
-                                    savSycho.dX2 = 1
-                                    savSycho.dY2 = 0
+                                    savSicho.dX1 = 0
+                                    savSicho.dY1 = -1
+                                    savSicho.dX2 = 1
+                                    savSicho.dY2 = 0
                                 End If
                             Case Keys.Right * Keys.Down
                                 If sichoMuki1 = Keys.Right Then
-                                    savSycho.dX1 = 1
-                                    savSycho.dY1 = 0
-                                    savSycho.dX2 = 0
-                                    savSycho.dY2 = 1
+                                    savSicho.dX1 = 1
+                                    savSicho.dY1 = 0
+                                    savSicho.dX2 = 0
+                                    savSicho.dY2 = 1
                                 End If
                                 If sichoMuki1 = Keys.Down Then
-                                    savSycho.dX1 = 0
-                                    savSycho.dY1 = 1
-                                    savSycho.dX2 = 1
-                                    savSycho.dY2 = 0
+                                    savSicho.dX1 = 0
+                                    savSicho.dY1 = 1
+                                    savSicho.dX2 = 1
+                                    savSicho.dY2 = 0
                                 End If
                             Case Keys.Left * Keys.Down
                                 If sichoMuki1 = Keys.Left Then
-                                    savSycho.dX1 = -1
-                                    savSycho.dY1 = 0
-                                    savSycho.dX2 = 0
-                                    savSycho.dY2 = 1
+                                    savSicho.dX1 = -1
+                                    savSicho.dY1 = 0
+                                    savSicho.dX2 = 0
+                                    savSicho.dY2 = 1
                                 End If
                                 If sichoMuki1 = Keys.Down Then
-                                    savSycho.dX1 = 0
-                                    savSycho.dY1 = 1
-                                    savSycho.dX2 = -1
-                                    savSycho.dY2 = 0
+                                    savSicho.dX1 = 0
+                                    savSicho.dY1 = 1
+                                    savSicho.dX2 = -1
+                                    savSicho.dY2 = 0
                                 End If
                             Case Else
                                 sichoCount = 0
@@ -1055,16 +1055,16 @@ Public Class Form1
 
                         ' A nonzero value means a stone or the border ring at the first turn
                         ' point, and then nothing is drawn there.
-                        If GoBanStone(BBX + savSycho.dX2, BBY + savSycho.dY2) Then
+                        If GoBanStone(BBX + savSicho.dX2, BBY + savSicho.dY2) Then
                             GoTo SichoOUT
                         End If
 
                         If RadioButton1.Checked Then
-                            Pic2g.FillEllipse(sichoBlack, FreeX + (savSycho.dX2 * bDx) - (myPen1.Width / 2), FreeY + (savSycho.dY2 * bDy) - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
+                            Pic2g.FillEllipse(sichoBlack, FreeX + (savSicho.dX2 * bDx) - (myPen1.Width / 2), FreeY + (savSicho.dY2 * bDy) - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
                         End If
 
                         If RadioButton2.Checked Then
-                            Pic2g.FillEllipse(sichoWhite, FreeX + (savSycho.dX2 * bDx) - (myPen1.Width / 2), FreeY + (savSycho.dY2 * bDy) - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
+                            Pic2g.FillEllipse(sichoWhite, FreeX + (savSicho.dX2 * bDx) - (myPen1.Width / 2), FreeY + (savSicho.dY2 * bDy) - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
                         End If
 
 SichoOUT:
@@ -1073,12 +1073,12 @@ SichoOUT:
                         ' stone read from the screen, or at a numbered point.
                         While sichoFlag
                             If sichoCount = 1 Then
-                                X1 = savSycho.dX1
-                                Y1 = savSycho.dY1
+                                X1 = savSicho.dX1
+                                Y1 = savSicho.dY1
                                 sichoCount = 0
                             Else
-                                X1 = savSycho.dX2
-                                Y1 = savSycho.dY2
+                                X1 = savSicho.dX2
+                                Y1 = savSicho.dY2
                                 sichoCount = 1
                             End If
 
