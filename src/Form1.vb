@@ -400,8 +400,6 @@ Public Class Form1
                         myPen1.Color = System.Drawing.Color.LimeGreen
                     End If
 
-                    Pic2g.Dispose()
-                    Pic2g = Graphics.FromImage(PictureBox2.Image)
                     ' The line is a quarter of a cell wide and the dot an eighth, both truncated:
                     ' a 220 px grid gives 3 and 1.
                     myPen1.Width = Int(PictureBox5.Height / 18 / 4)
@@ -430,8 +428,6 @@ Public Class Form1
 
                     Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
 
-                    Pic2g.Dispose()
-                    Pic2g = Graphics.FromImage(PictureBox2.Image)
                     myPen1.Width = bDy / 4
 
                     ' A right drag clears a mark by drawing over it in Blue, which is transparent.
@@ -514,8 +510,6 @@ Public Class Form1
 
             Dim myPen1 As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black)
 
-            Pic2g.Dispose()
-            Pic2g = Graphics.FromImage(PictureBox2.Image)
             myPen1.Width = bDy / 4
             myPen1.Color = System.Drawing.Color.Blue
 
@@ -711,8 +705,6 @@ Public Class Form1
                     If GoBanStone(i, j) < 0 Then
                         myPen1.Color = System.Drawing.Color.White
                     End If
-                    Pic2g.Dispose()
-                    Pic2g = Graphics.FromImage(PictureBox2.Image)
                     myPen1.Width = bDy / 8
                     Pic2g.DrawRectangle(myPen1, FreeX - (myPen1.Width / 2), FreeY - (myPen1.Width / 2), myPen1.Width, myPen1.Width)
                     PictureBox2.Refresh()
@@ -863,9 +855,6 @@ Public Class Form1
                     myPen1.Color = System.Drawing.Color.White
                     myBrush.Color = System.Drawing.Color.White
                 End If
-
-                Pic2g.Dispose()
-                Pic2g = Graphics.FromImage(PictureBox2.Image)
 
                 ' The stone diameter is one cell less 2 px, about 10 px on a 220 px grid.
                 myPen1.Width = bDy - 2
@@ -1039,9 +1028,6 @@ Public Class Form1
                         Dim myPen1 As Pen = New Pen(Color.Black)
                         Dim sichoBlack As New SolidBrush(Color.DarkSlateGray)
                         Dim sichoWhite As New SolidBrush(Color.LightGray)
-
-                        Pic2g.Dispose()
-                        Pic2g = Graphics.FromImage(PictureBox2.Image)
 
                         Dim X1, Y1 As Integer
                         ' The walk moves BBX/BBY, so the start is kept for the next ladder.
